@@ -108,12 +108,8 @@ Public Class MainForm
         BackColor = Color.FromArgb(Conf.ReadIniString("Main", "BackGround"))
         UpdateNetworkInterface()
         
-        Dim downloadThread As New Thread(AddressOf ConvertDownload)
-        Dim uploadThread As New Thread(AddressOf ConvertUpload)
-
-        
-        downloadThread.Start()
-        uploadThread.Start()
+        ConvertDownload()
+        ConvertUpload()
 
     End Sub
     

@@ -1,0 +1,53 @@
+Imports System.Drawing
+Imports Xunit
+
+Public Class SettingsWindowTests
+    Private Shared ReadOnly Defaults As New Dictionary(Of String, String) From {
+        {"FontColorS", "-8323328"}, {"FontColorM", "-256"}, {"FontColorF", "-65536"},
+        {"BackGround", "-16777216"}, {"Font", "Times New Roman"}, {"FontSize", "10"}}
+
+    <Fact>
+    Public Sub RestoreWritesTheDefaultsAndTheColourButtonsShowThem()
+        For Each key As String In Defaults.Keys
+            Conf.WriteIni("Main", key, "6")
+        Next
+        Using opt As New frmOpt()
+            opt.Show()
+            opt.Button1.PerformClick()
+            For Each entry In Defaults
+                Assert.Equal(entry.Value, Stored(entry.Key))
+            Next
+            Assert.Equal(-8323328, opt.btnColor1.ForeColor.ToArgb())
+            Assert.Equal(-256, opt.btnColor2.ForeColor.ToArgb())
+            Assert.Equal(-65536, opt.btnColor3.ForeColor.ToArgb())
+            Assert.Equal(-16777216, opt.Button2.ForeColor.ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingASizeAFontAndTransparentStoresThem()
+        Conf.WriteIni("Main", "FontSize", "10")
+        Using opt As New frmOpt()
+            opt.Show()
+            opt.lstSize.SelectedIndex = opt.lstSize.Items.IndexOf("14")
+            opt.lstFont.SelectedIndex = opt.lstFont.Items.Count - 1
+            opt.Button3.PerformClick()
+            Assert.Equal("14", Stored("FontSize"))
+            Assert.Equal(opt.lstFont.Items(opt.lstFont.Items.Count - 1), Stored("Font"))
+            Assert.Equal(Color.Transparent.ToArgb().ToString(), Stored("BackGround"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ATickAfterAChangeDrawsTheTrayIconsOnTheStoredBackground()
+        Using opt As New frmOpt(), form As New MainForm()
+            opt.Show()
+            opt.Button1.PerformClick()
+            Tick(form)
+            Assert.Equal(Color.Black.ToArgb(), form.NotifyIconD.Icon.ToBitmap().GetPixel(15, 15).ToArgb())
+            opt.Button3.PerformClick()
+            Tick(form)
+            Assert.Equal(0, form.NotifyIcon.Icon.ToBitmap().GetPixel(15, 15).A)
+        End Using
+    End Sub
+End Class
