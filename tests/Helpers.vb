@@ -6,11 +6,12 @@ Imports Pivo.Ini
 
 ' The conf.ini beside the runner, which the program's code reads, and ways into MainForm's private parts.
 Public Module Helpers
-    Public ReadOnly Conf As New IniUtility(Path.Combine(Application.StartupPath, "conf.ini"))
+    Private ReadOnly ConfPath As String = Path.Combine(Application.StartupPath, "conf.ini")
+    Public ReadOnly Conf As New IniUtility(ConfPath)
 
     ' The value of key as the file holds it.
     Public Function Stored(ByVal key As String) As String
-        Return File.ReadAllLines(Path.Combine(Application.StartupPath, "conf.ini")).Single(Function(line) line.StartsWith(key & "=")).Substring(key.Length + 1)
+        Return File.ReadAllLines(ConfPath).Single(Function(line) line.StartsWith(key & "=")).Substring(key.Length + 1)
     End Function
 
     Public Function Combo(ByVal form As MainForm) As ComboBox
