@@ -123,9 +123,20 @@ Public Class MainFormTests
                 End Using
             End Function)
         WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", CType(listener.LocalEndpoint, IPEndPoint).Port)
+        ' Only an offer's message box runs this timer while Load goes on; it closes the box, so
+        ' that a wrong offer fails the test instead of waiting for a click.
+        Dim offered As Boolean = False
+        Dim watchdog As New Timer With {.Interval = 2000}
+        AddHandler watchdog.Tick, Sub()
+                                      offered = True
+                                      Application.OpenForms.Cast(Of Form)().Single(Function(box) box.Text = "Обновление").Close()
+                                  End Sub
+        watchdog.Start()
         Using form As New MainForm()
             form.Show()
+            watchdog.Stop()
             Assert.Equal("GET http://updates.example/trafficwatch.txt HTTP/1.1", server.Result)
+            Assert.False(offered)
             Assert.Equal("TrafficWatch - скорость отдачи", form.NotifyIcon.Text)
         End Using
         listener.Stop()
