@@ -15,6 +15,7 @@ Public Class MainForm
     Dim Conf As New IniUtility(Application.StartupPath & "\conf.ini")
     Dim FontName As String
     Dim FontSize As Integer = 10
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
     
     
     Public Sub New()
@@ -69,8 +70,10 @@ Public Class MainForm
             
             Dim stats As IPv4InterfaceStatistics = selectedNic.GetIPv4Statistics()
 
-            Dim SpeedUpload As Integer = CInt(Int(stats.BytesSent - Double.Parse(lblBytesSent.Text)) / 1024 )
-            Dim SpeedDownload As Integer = CInt(Int(stats.BytesReceived - Double.Parse(lblBytesReceived.Text)) / 1024 )
+            If lblBytesSent.Text = "0" Then lblBytesSent.Text = stats.BytesSent.ToString()
+            If lblBytesReceived.Text = "0" Then lblBytesReceived.Text = stats.BytesReceived.ToString()
+            Dim SpeedUpload As Integer = CInt(Int(stats.BytesSent - Double.Parse(lblBytesSent.Text)) / 1024 / (timer.Interval / 1000))
+            Dim SpeedDownload As Integer = CInt(Int(stats.BytesReceived - Double.Parse(lblBytesReceived.Text)) / 1024 / (timer.Interval / 1000))
             
             
             lblSpeed.Text = selectedNic.Speed.ToString()
@@ -126,7 +129,7 @@ Public Class MainForm
         If Int(speedText) >= 100 Then
             
             If Int(speedText) >= 1000 Then
-                speedText = speedText.Remove(2 ,2).Insert(1 ,".")
+                speedText = speedText.Remove(speedText.Length - 2).Insert(speedText.Length - 3, ".")
                 speedCaption = speedText + " МВ/s"
                 LblOtdSpeed.Text = speedCaption
                 FontColor = Color.FromArgb(Conf.ReadIniString("Main", "FontColorF")) ' Цвет шрифта сообщения
@@ -160,7 +163,15 @@ Public Class MainForm
 
         
         Dim myBitmap As New Bitmap(tBitmap)
+        Dim oldIcon As Icon = NotifyIcon.Icon
         NotifyIcon.Icon = Icon.FromHandle(myBitmap.GetHicon)
+        If oldIcon IsNot Nothing AndAlso Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(oldIcon.Handle)
+        tGraphics.Dispose()
+        tFont.Dispose()
+        tBrush.Dispose()
+        BackColorB.Dispose()
+        tBitmap.Dispose()
+        myBitmap.Dispose()
     End Sub  
     
     
@@ -177,7 +188,7 @@ Public Class MainForm
         If Int(speedText) >= 100 Then
             
             If Int(speedText) >= 1000 Then
-                speedText = speedText.Remove(2 ,2).Insert(1 ,".")
+                speedText = speedText.Remove(speedText.Length - 2).Insert(speedText.Length - 3, ".")
                 speedCaption = speedText + " МВ/s"
                 lblDownloadSpeed.Text = speedCaption
                 FontColor = Color.FromArgb(Conf.ReadIniString("Main", "FontColorF")) ' Цвет шрифта сообщения
@@ -209,7 +220,15 @@ Public Class MainForm
         tGraphics.DrawString(speedText, tFont, tBrush, tPoint) ' Собственно, рисование
         
         Dim myBitmap As New Bitmap(tBitmap)
+        Dim oldIcon As Icon = NotifyIconD.Icon
         NotifyIconD.Icon = Icon.FromHandle(myBitmap.GetHicon)
+        If oldIcon IsNot Nothing AndAlso Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(oldIcon.Handle)
+        tGraphics.Dispose()
+        tFont.Dispose()
+        tBrush.Dispose()
+        BackColorB.Dispose()
+        tBitmap.Dispose()
+        myBitmap.Dispose()
     
     End Sub
 
@@ -242,6 +261,8 @@ Public Class MainForm
         frmOpt.Show()
     End Sub
     Private Sub cmbInterface_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbInterface.SelectedIndexChanged
+        lblBytesSent.Text = "0"
+        lblBytesReceived.Text = "0"
         Try
             Conf.WriteIni("Main", "Adapter", cmbInterface.Items(cmbInterface.SelectedIndex))
         Catch ex as Exception

@@ -44,28 +44,32 @@ Public Class frmOpt
     End Sub
 
     Private Sub btnColor1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor1.Click
-        ColorDialog.ShowDialog()
-        Conf.WriteIni("Main", "FontColorS", ColorDialog.Color.ToArgb)
+        If ColorDialog.ShowDialog() = DialogResult.OK Then
+            Conf.WriteIni("Main", "FontColorS", ColorDialog.Color.ToArgb)
+        End If
         ' The button shows the value read back from the file rather than the dialog's colour, so
         ' it reflects what was stored.
         btnColor1.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorS"))
     End Sub
 
     Private Sub btnColor2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor2.Click
-        ColorDialog.ShowDialog()
-        Conf.WriteIni("Main", "FontColorM", ColorDialog.Color.ToArgb)
+        If ColorDialog.ShowDialog() = DialogResult.OK Then
+            Conf.WriteIni("Main", "FontColorM", ColorDialog.Color.ToArgb)
+        End If
         btnColor2.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorM"))
     End Sub
 
     Private Sub btnColor3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor3.Click
-        ColorDialog.ShowDialog()
-        Conf.WriteIni("Main", "FontColorF", ColorDialog.Color.ToArgb)
+        If ColorDialog.ShowDialog() = DialogResult.OK Then
+            Conf.WriteIni("Main", "FontColorF", ColorDialog.Color.ToArgb)
+        End If
         btnColor3.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorF"))
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        ColorDialog.ShowDialog()
-        Conf.WriteIni("Main", "BackGround", ColorDialog.Color.ToArgb)
+        If ColorDialog.ShowDialog() = DialogResult.OK Then
+            Conf.WriteIni("Main", "BackGround", ColorDialog.Color.ToArgb)
+        End If
         Button2.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "BackGround"))
     End Sub
 

@@ -9,6 +9,7 @@ Public Class frmSpeedTest
         End If
     End Sub
     Private Sub Timer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer.Tick
+        If WebBrowser1.Document Is Nothing Then Exit Sub
         For i = 0 To WebBrowser1.Document.Images.Count - 1
             If WebBrowser1.Document.Images(i).OuterHtml.Contains("vertical") Then
                 ' Polling stops at a result image, but the loop continues, so a later match

@@ -1,5 +1,6 @@
 Imports System.Drawing
 Imports System.IO
+Imports System.Net
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports Pivo.Ini
@@ -18,6 +19,18 @@ Public Module Helpers
         Return CType(form.Controls("cmbInterface"), ComboBox)
     End Function
 
+    Public Function FormTimer(ByVal form As MainForm) As Timer
+        Return CType(GetType(MainForm).GetField("timer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Timer)
+    End Function
+
+    ' MainForm's timer runs as long as the program does; a test's form stops it when disposed, so
+    ' that it ticks in no later test's message loop.
+    Public Function NewMainForm() As MainForm
+        Dim form As New MainForm()
+        AddHandler form.Disposed, Sub() FormTimer(form).Stop()
+        Return form
+    End Function
+
     Public Sub Tick(ByVal form As MainForm)
         GetType(MainForm).GetMethod("timer_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
     End Sub
@@ -27,3 +40,19 @@ Public Module Helpers
         Return From x In Enumerable.Range(0, bitmap.Width) From y In Enumerable.Range(0, bitmap.Height) Select bitmap.GetPixel(x, y)
     End Function
 End Module
+
+' A closed port on this machine stands for the unreachable update server, so that Load's update
+' check fails at once whatever the machine's hosts file says.
+Public MustInherit Class WithoutUpdateServer
+    Implements IDisposable
+
+    Private ReadOnly savedProxy As IWebProxy = WebRequest.DefaultWebProxy
+
+    Public Sub New()
+        WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", 9)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        WebRequest.DefaultWebProxy = savedProxy
+    End Sub
+End Class

@@ -1,7 +1,10 @@
 Imports System.Drawing
+Imports System.Windows.Forms
 Imports Xunit
 
 Public Class SettingsWindowTests
+    Inherits WithoutUpdateServer
+
     Private Shared ReadOnly Defaults As New Dictionary(Of String, String) From {
         {"FontColorS", "-8323328"}, {"FontColorM", "-256"}, {"FontColorF", "-65536"},
         {"BackGround", "-16777216"}, {"Font", "Times New Roman"}, {"FontSize", "10"}}
@@ -39,8 +42,27 @@ Public Class SettingsWindowTests
     End Sub
 
     <Fact>
+    Public Sub CancellingTheColourDialogKeepsTheStoredColour()
+        Using opt As New frmOpt()
+            opt.Show()
+            Dim cancel As New Timer With {.Interval = 500}
+            AddHandler cancel.Tick, Sub()
+                                        cancel.Stop()
+                                        Application.OpenForms.Cast(Of Form)().Single(Function(box) box.Text = "Color").DialogResult = DialogResult.Cancel
+                                    End Sub
+            For Each colour In {("FontColorS", opt.btnColor1), ("FontColorM", opt.btnColor2), ("FontColorF", opt.btnColor3), ("BackGround", opt.Button2)}
+                Conf.WriteIni("Main", colour.Item1, Color.Lime.ToArgb())
+                cancel.Start()
+                colour.Item2.PerformClick()
+                Assert.Equal(Color.Lime.ToArgb().ToString(), Stored(colour.Item1))
+            Next
+            opt.Button1.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ATickAfterAChangeDrawsTheTrayIconsOnTheStoredBackground()
-        Using opt As New frmOpt(), form As New MainForm()
+        Using opt As New frmOpt(), form As MainForm = NewMainForm()
             opt.Show()
             opt.Button1.PerformClick()
             Tick(form)
