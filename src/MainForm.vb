@@ -11,7 +11,7 @@ Public Class MainForm
     Dim nicArr() As NetworkInterface
     Private timer As System.Windows.Forms.Timer
     Dim i As Integer
-    Dim BackColor As Color = Color.Black
+    Dim IconBackColor As Color = Color.Black
     Dim Conf As New IniUtility(Application.StartupPath & "\conf.ini")
     Dim FontName As String
     Dim FontSize As Integer = 10
@@ -108,7 +108,7 @@ Public Class MainForm
         End If
         FontSize = Conf.ReadIniInteger("Main", "FontSize")
         FontName = Conf.ReadIniString("Main", "Font")
-        BackColor = Color.FromArgb(Conf.ReadIniString("Main", "BackGround"))
+        IconBackColor = Color.FromArgb(Conf.ReadIniString("Main", "BackGround"))
         UpdateNetworkInterface()
         
         ConvertDownload()
@@ -156,7 +156,7 @@ Public Class MainForm
         Dim tPoint As New PointF(0, 0) ' Расположение на полотне
         
         Dim tBrush As New SolidBrush(FontColor) ' Кисть для рисования
-        Dim BackColorB As New SolidBrush(BackColor) ' Кисть для рисования
+        Dim BackColorB As New SolidBrush(IconBackColor) ' Кисть для рисования
         tGraphics.FillRectangle(BackColorB, 0, 0, width, bordersize)
         tGraphics.DrawString(speedText, tFont, tBrush, tPoint) ' Собственно, рисование
         
@@ -215,7 +215,7 @@ Public Class MainForm
         Dim tPoint As New PointF(0, 0) ' Расположение на полотне
         
         Dim tBrush As New SolidBrush(FontColor) ' Кисть для рисования
-        Dim BackColorB As New SolidBrush(BackColor) ' Кисть для рисования
+        Dim BackColorB As New SolidBrush(IconBackColor) ' Кисть для рисования
         tGraphics.FillRectangle(BackColorB, 0, 0, width, bordersize)
         tGraphics.DrawString(speedText, tFont, tBrush, tPoint) ' Собственно, рисование
         
