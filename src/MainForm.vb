@@ -118,7 +118,7 @@ Public Class MainForm
     
     Public Sub ConvertUpload()
         
-        Dim bordersize As Integer = 16
+        Dim height As Integer = 16
 
         Dim width As Integer = 16
         Dim tBitmap As Bitmap
@@ -149,7 +149,7 @@ Public Class MainForm
         End If
         
 
-        tBitmap = New Bitmap(width, bordersize)
+        tBitmap = New Bitmap(width, height)
         Dim tGraphics As Graphics = Graphics.FromImage(tBitmap)
         Dim tFont As New Font(FontName, FontSize) ' Шрифт
         
@@ -157,7 +157,7 @@ Public Class MainForm
         
         Dim tBrush As New SolidBrush(FontColor) ' Кисть для рисования
         Dim BackColorB As New SolidBrush(IconBackColor) ' Кисть для рисования
-        tGraphics.FillRectangle(BackColorB, 0, 0, width, bordersize)
+        tGraphics.FillRectangle(BackColorB, 0, 0, width, height)
         tGraphics.DrawString(speedText, tFont, tBrush, tPoint) ' Собственно, рисование
         
 
@@ -177,7 +177,7 @@ Public Class MainForm
     
     Public Sub ConvertDownload()
  
-        Dim bordersize As Integer = 16
+        Dim height As Integer = 16
 
         Dim width As Integer = 16
         Dim tBitmap As Bitmap
@@ -208,7 +208,7 @@ Public Class MainForm
         End If
         
 
-        tBitmap = New Bitmap(width, bordersize)
+        tBitmap = New Bitmap(width, height)
         Dim tGraphics As Graphics = Graphics.FromImage(tBitmap)
         Dim tFont As New Font(FontName, FontSize) ' Шрифт
         
@@ -216,7 +216,7 @@ Public Class MainForm
         
         Dim tBrush As New SolidBrush(FontColor) ' Кисть для рисования
         Dim BackColorB As New SolidBrush(IconBackColor) ' Кисть для рисования
-        tGraphics.FillRectangle(BackColorB, 0, 0, width, bordersize)
+        tGraphics.FillRectangle(BackColorB, 0, 0, width, height)
         tGraphics.DrawString(speedText, tFont, tBrush, tPoint) ' Собственно, рисование
         
         Dim myBitmap As New Bitmap(tBitmap)
