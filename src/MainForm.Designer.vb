@@ -44,7 +44,7 @@ Partial class MainForm
 		Me.label2 = New System.Windows.Forms.Label()
 		Me.cmbInterface = New System.Windows.Forms.ComboBox()
 		Me.NotifyIcon = New System.Windows.Forms.NotifyIcon(Me.components)
-		Me.LblOtdSpeed = New System.Windows.Forms.Label()
+		Me.lblUploadSpeed = New System.Windows.Forms.Label()
 		Me.lblDownloadSpeed = New System.Windows.Forms.Label()
 		Me.Label9 = New System.Windows.Forms.Label()
 		Me.Label10 = New System.Windows.Forms.Label()
@@ -175,14 +175,14 @@ Partial class MainForm
 		Me.NotifyIcon.Text = "TrafficWatch"
 		Me.NotifyIcon.Visible = True
 		'
-		'LblOtdSpeed
+		'lblUploadSpeed
 		'
-		Me.LblOtdSpeed.AutoSize = True
-		Me.LblOtdSpeed.Location = New System.Drawing.Point(123, 92)
-		Me.LblOtdSpeed.Name = "LblOtdSpeed"
-		Me.LblOtdSpeed.Size = New System.Drawing.Size(13, 13)
-		Me.LblOtdSpeed.TabIndex = 33
-		Me.LblOtdSpeed.Text = "0"
+		Me.lblUploadSpeed.AutoSize = True
+		Me.lblUploadSpeed.Location = New System.Drawing.Point(123, 92)
+		Me.lblUploadSpeed.Name = "lblUploadSpeed"
+		Me.lblUploadSpeed.Size = New System.Drawing.Size(13, 13)
+		Me.lblUploadSpeed.TabIndex = 33
+		Me.lblUploadSpeed.Text = "0"
 		'
 		'lblDownloadSpeed
 		'
@@ -241,7 +241,7 @@ Partial class MainForm
 		Me.ClientSize = New System.Drawing.Size(201, 158)
 		Me.Controls.Add(Me.btnSpeedTest)
 		Me.Controls.Add(Me.btnOpt)
-		Me.Controls.Add(Me.LblOtdSpeed)
+		Me.Controls.Add(Me.lblUploadSpeed)
 		Me.Controls.Add(Me.lblDownloadSpeed)
 		Me.Controls.Add(Me.Label9)
 		Me.Controls.Add(Me.Label10)
@@ -283,7 +283,7 @@ Partial class MainForm
 	Private WithEvents label2 As System.Windows.Forms.Label
 	Private WithEvents cmbInterface As System.Windows.Forms.ComboBox
 	Friend WithEvents NotifyIcon As System.Windows.Forms.NotifyIcon
-	Private WithEvents LblOtdSpeed As System.Windows.Forms.Label
+	Private WithEvents lblUploadSpeed As System.Windows.Forms.Label
 	Private WithEvents lblDownloadSpeed As System.Windows.Forms.Label
 	Private WithEvents Label9 As System.Windows.Forms.Label
 	Private WithEvents Label10 As System.Windows.Forms.Label

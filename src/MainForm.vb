@@ -131,17 +131,17 @@ Public Class MainForm
             If Int(speedText) >= 1000 Then
                 speedText = speedText.Remove(speedText.Length - 2).Insert(speedText.Length - 3, ".")
                 speedCaption = speedText + " МВ/s"
-                LblOtdSpeed.Text = speedCaption
+                lblUploadSpeed.Text = speedCaption
                 FontColor = Color.FromArgb(Conf.ReadIniString("Main", "FontColorF")) ' Цвет шрифта сообщения
             Else    
                 speedText = speedText.Remove(2 ,1)
                 speedCaption = "0," + speedText + " МВ/s"
-                LblOtdSpeed.Text = speedCaption
+                lblUploadSpeed.Text = speedCaption
                 FontColor = Color.FromArgb(Conf.ReadIniString("Main", "FontColorM")) ' Цвет шрифта сообщения
             End If
         Else
             speedCaption = speedText + " KВ/s"
-            LblOtdSpeed.Text = speedCaption
+            lblUploadSpeed.Text = speedCaption
             If speedText.Length = 1 Then
                 speedText = speedText.Replace(" KB/s","").Insert(0,"0")
             End If

@@ -106,7 +106,7 @@ Public Class MainFormTests
                 form.ConvertDownload()
                 form.ConvertUpload()
                 Assert.Equal(band.Item2, form.Controls("lblDownloadSpeed").Text)
-                Assert.Equal(band.Item2, form.Controls("LblOtdSpeed").Text)
+                Assert.Equal(band.Item2, form.Controls("lblUploadSpeed").Text)
                 Dim colour As Color = Color.FromArgb(Conf.ReadIniInteger("Main", band.Item3))
                 Assert.Contains(colour, Pixels(form.NotifyIconD.Icon))
                 Assert.Contains(colour, Pixels(form.NotifyIcon.Icon))
