@@ -23,12 +23,12 @@ Partial Class frmOpt
         Me.btnColor2 = New System.Windows.Forms.Button
         Me.btnColor3 = New System.Windows.Forms.Button
         Me.ColorDialog = New System.Windows.Forms.ColorDialog
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnDefaults = New System.Windows.Forms.Button
         Me.FontDialog = New System.Windows.Forms.FontDialog
         Me.lstFont = New System.Windows.Forms.ListBox
         Me.lstSize = New System.Windows.Forms.ListBox
-        Me.Button2 = New System.Windows.Forms.Button
-        Me.Button3 = New System.Windows.Forms.Button
+        Me.btnBackColor = New System.Windows.Forms.Button
+        Me.btnTransparent = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'btnColor1
@@ -58,14 +58,14 @@ Partial Class frmOpt
         Me.btnColor3.Text = "ЦВЕТ #3"
         Me.btnColor3.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btnDefaults
         '
-        Me.Button1.Location = New System.Drawing.Point(188, 90)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(161, 23)
-        Me.Button1.TabIndex = 3
-        Me.Button1.Text = "ВОССТАНОВИТЬ"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnDefaults.Location = New System.Drawing.Point(188, 90)
+        Me.btnDefaults.Name = "btnDefaults"
+        Me.btnDefaults.Size = New System.Drawing.Size(161, 23)
+        Me.btnDefaults.TabIndex = 3
+        Me.btnDefaults.Text = "ВОССТАНОВИТЬ"
+        Me.btnDefaults.UseVisualStyleBackColor = True
         '
         'lstFont
         '
@@ -84,34 +84,34 @@ Partial Class frmOpt
         Me.lstSize.Size = New System.Drawing.Size(34, 82)
         Me.lstSize.TabIndex = 5
         '
-        'Button2
+        'btnBackColor
         '
-        Me.Button2.Location = New System.Drawing.Point(1, 90)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(75, 23)
-        Me.Button2.TabIndex = 6
-        Me.Button2.Text = "ФОН"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btnBackColor.Location = New System.Drawing.Point(1, 90)
+        Me.btnBackColor.Name = "btnBackColor"
+        Me.btnBackColor.Size = New System.Drawing.Size(75, 23)
+        Me.btnBackColor.TabIndex = 6
+        Me.btnBackColor.Text = "ФОН"
+        Me.btnBackColor.UseVisualStyleBackColor = True
         '
-        'Button3
+        'btnTransparent
         '
-        Me.Button3.Location = New System.Drawing.Point(82, 90)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(100, 23)
-        Me.Button3.TabIndex = 7
-        Me.Button3.Text = "ПРОЗРАЧНЫЙ"
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.btnTransparent.Location = New System.Drawing.Point(82, 90)
+        Me.btnTransparent.Name = "btnTransparent"
+        Me.btnTransparent.Size = New System.Drawing.Size(100, 23)
+        Me.btnTransparent.TabIndex = 7
+        Me.btnTransparent.Text = "ПРОЗРАЧНЫЙ"
+        Me.btnTransparent.UseVisualStyleBackColor = True
         '
         'frmOpt
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(351, 115)
-        Me.Controls.Add(Me.Button3)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnTransparent)
+        Me.Controls.Add(Me.btnBackColor)
         Me.Controls.Add(Me.lstSize)
         Me.Controls.Add(Me.lstFont)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnDefaults)
         Me.Controls.Add(Me.btnColor3)
         Me.Controls.Add(Me.btnColor2)
         Me.Controls.Add(Me.btnColor1)
@@ -130,10 +130,10 @@ Partial Class frmOpt
     Friend WithEvents btnColor2 As System.Windows.Forms.Button
     Friend WithEvents btnColor3 As System.Windows.Forms.Button
     Friend WithEvents ColorDialog As System.Windows.Forms.ColorDialog
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnDefaults As System.Windows.Forms.Button
     Friend WithEvents FontDialog As System.Windows.Forms.FontDialog
     Friend WithEvents lstFont As System.Windows.Forms.ListBox
     Friend WithEvents lstSize As System.Windows.Forms.ListBox
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents btnBackColor As System.Windows.Forms.Button
+    Friend WithEvents btnTransparent As System.Windows.Forms.Button
 End Class

@@ -40,7 +40,7 @@ Public Class frmOpt
         btnColor1.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorS"))
         btnColor2.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorM"))
         btnColor3.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorF"))
-        Button2.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "BackGround"))
+        btnBackColor.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "BackGround"))
     End Sub
 
     Private Sub btnColor1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor1.Click
@@ -66,15 +66,15 @@ Public Class frmOpt
         btnColor3.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorF"))
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub btnBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackColor.Click
         If ColorDialog.ShowDialog() = DialogResult.OK Then
             Conf.WriteIni("Main", "BackGround", ColorDialog.Color.ToArgb)
         End If
-        Button2.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "BackGround"))
+        btnBackColor.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "BackGround"))
     End Sub
 
     Private Sub lstFont_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFont.SelectedIndexChanged
-        ' Setting SelectedIndex in Load or in Button1_Click raises this event, so the matched
+        ' Setting SelectedIndex in Load or in btnDefaults_Click raises this event, so the matched
         ' value is written back to the file unchanged.
         Conf.WriteIni("Main", "Font", lstFont.Items(lstFont.SelectedIndex))
     End Sub
@@ -83,7 +83,7 @@ Public Class frmOpt
         Conf.WriteIni("Main", "FontSize", lstSize.Items(lstSize.SelectedIndex))
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnDefaults_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefaults.Click
         ' Colours are stored as signed 32-bit ARGB integers, the same form ToArgb returns. For
         ' example, -16777216 is &HFF000000, which is opaque black.
         Conf.WriteIni("Main", "FontColorS", "-8323328")
@@ -111,10 +111,10 @@ Public Class frmOpt
         btnColor1.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorS"))
         btnColor2.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorM"))
         btnColor3.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "FontColorF"))
-        Button2.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "BackGround"))
+        btnBackColor.ForeColor = System.Drawing.Color.FromArgb(Conf.ReadIniInteger("Main", "BackGround"))
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub btnTransparent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTransparent.Click
         ' Color.Transparent has alpha 0, so FromArgb on the stored value gives a fully transparent
         ' colour.
         Conf.WriteIni("Main", "BackGround", Color.Transparent.ToArgb)

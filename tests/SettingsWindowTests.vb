@@ -16,14 +16,14 @@ Public Class SettingsWindowTests
         Next
         Using opt As New frmOpt()
             opt.Show()
-            opt.Button1.PerformClick()
+            opt.btnDefaults.PerformClick()
             For Each entry In Defaults
                 Assert.Equal(entry.Value, Stored(entry.Key))
             Next
             Assert.Equal(-8323328, opt.btnColor1.ForeColor.ToArgb())
             Assert.Equal(-256, opt.btnColor2.ForeColor.ToArgb())
             Assert.Equal(-65536, opt.btnColor3.ForeColor.ToArgb())
-            Assert.Equal(-16777216, opt.Button2.ForeColor.ToArgb())
+            Assert.Equal(-16777216, opt.btnBackColor.ForeColor.ToArgb())
         End Using
     End Sub
 
@@ -34,7 +34,7 @@ Public Class SettingsWindowTests
             opt.Show()
             opt.lstSize.SelectedIndex = opt.lstSize.Items.IndexOf("14")
             opt.lstFont.SelectedIndex = opt.lstFont.Items.Count - 1
-            opt.Button3.PerformClick()
+            opt.btnTransparent.PerformClick()
             Assert.Equal("14", Stored("FontSize"))
             Assert.Equal(opt.lstFont.Items(opt.lstFont.Items.Count - 1), Stored("Font"))
             Assert.Equal(Color.Transparent.ToArgb().ToString(), Stored("BackGround"))
@@ -50,13 +50,13 @@ Public Class SettingsWindowTests
                                         cancel.Stop()
                                         Application.OpenForms.Cast(Of Form)().Single(Function(box) box.Text = "Color").DialogResult = DialogResult.Cancel
                                     End Sub
-            For Each colour In {("FontColorS", opt.btnColor1), ("FontColorM", opt.btnColor2), ("FontColorF", opt.btnColor3), ("BackGround", opt.Button2)}
+            For Each colour In {("FontColorS", opt.btnColor1), ("FontColorM", opt.btnColor2), ("FontColorF", opt.btnColor3), ("BackGround", opt.btnBackColor)}
                 Conf.WriteIni("Main", colour.Item1, Color.Lime.ToArgb())
                 cancel.Start()
                 colour.Item2.PerformClick()
                 Assert.Equal(Color.Lime.ToArgb().ToString(), Stored(colour.Item1))
             Next
-            opt.Button1.PerformClick()
+            opt.btnDefaults.PerformClick()
         End Using
     End Sub
 
@@ -64,10 +64,10 @@ Public Class SettingsWindowTests
     Public Sub ATickAfterAChangeDrawsTheTrayIconsOnTheStoredBackground()
         Using opt As New frmOpt(), form As MainForm = NewMainForm()
             opt.Show()
-            opt.Button1.PerformClick()
+            opt.btnDefaults.PerformClick()
             Tick(form)
             Assert.Equal(Color.Black.ToArgb(), form.NotifyIconD.Icon.ToBitmap().GetPixel(15, 15).ToArgb())
-            opt.Button3.PerformClick()
+            opt.btnTransparent.PerformClick()
             Tick(form)
             Assert.Equal(0, form.NotifyIcon.Icon.ToBitmap().GetPixel(15, 15).A)
         End Using
