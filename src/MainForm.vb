@@ -72,14 +72,13 @@ Public Class MainForm
 
             If lblBytesSent.Text = "0" Then lblBytesSent.Text = stats.BytesSent.ToString()
             If lblBytesReceived.Text = "0" Then lblBytesReceived.Text = stats.BytesReceived.ToString()
-            Dim SpeedUpload As Integer = CInt(Int(stats.BytesSent - Double.Parse(lblBytesSent.Text)) / 1024 / (timer.Interval / 1000))
-            Dim SpeedDownload As Integer = CInt(Int(stats.BytesReceived - Double.Parse(lblBytesReceived.Text)) / 1024 / (timer.Interval / 1000))
+            Dim SpeedUpload As Integer = CInt((stats.BytesSent - Double.Parse(lblBytesSent.Text)) / 1024 / (timer.Interval / 1000))
+            Dim SpeedDownload As Integer = CInt((stats.BytesReceived - Double.Parse(lblBytesReceived.Text)) / 1024 / (timer.Interval / 1000))
             
             
             lblSpeed.Text = selectedNic.Speed.ToString()
             lblInterfaceType.Text = selectedNic.NetworkInterfaceType.ToString()
             
-            lblSpeed.Text = selectedNic.Speed.ToString()
             
             lblBytesReceived.Text = stats.BytesReceived.ToString()
             lblBytesSent.Text = stats.BytesSent.ToString()
@@ -143,7 +142,7 @@ Public Class MainForm
             speedCaption = speedText + " KВ/s"
             lblUploadSpeed.Text = speedCaption
             If speedText.Length = 1 Then
-                speedText = speedText.Replace(" KB/s","").Insert(0,"0")
+                speedText = speedText.Insert(0,"0")
             End If
             FontColor = Color.FromArgb(Conf.ReadIniString("Main", "FontColorS")) ' Цвет шрифта сообщения
         End If
@@ -162,16 +161,14 @@ Public Class MainForm
         
 
         
-        Dim myBitmap As New Bitmap(tBitmap)
         Dim oldIcon As Icon = NotifyIcon.Icon
-        NotifyIcon.Icon = Icon.FromHandle(myBitmap.GetHicon)
+        NotifyIcon.Icon = Icon.FromHandle(tBitmap.GetHicon)
         If oldIcon IsNot Nothing AndAlso Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(oldIcon.Handle)
         tGraphics.Dispose()
         tFont.Dispose()
         tBrush.Dispose()
         BackColorB.Dispose()
         tBitmap.Dispose()
-        myBitmap.Dispose()
     End Sub  
     
     
@@ -202,7 +199,7 @@ Public Class MainForm
             speedCaption = speedText + " KВ/s"
             lblDownloadSpeed.Text = speedCaption
             If speedText.Length = 1 Then
-                speedText = speedText.Replace(" KB/s","").Insert(0,"0")
+                speedText = speedText.Insert(0,"0")
             End If
             FontColor = Color.FromArgb(Conf.ReadIniString("Main", "FontColorS")) ' Цвет шрифта сообщения
         End If
@@ -219,16 +216,14 @@ Public Class MainForm
         tGraphics.FillRectangle(BackColorB, 0, 0, width, height)
         tGraphics.DrawString(speedText, tFont, tBrush, tPoint) ' Собственно, рисование
         
-        Dim myBitmap As New Bitmap(tBitmap)
         Dim oldIcon As Icon = NotifyIconD.Icon
-        NotifyIconD.Icon = Icon.FromHandle(myBitmap.GetHicon)
+        NotifyIconD.Icon = Icon.FromHandle(tBitmap.GetHicon)
         If oldIcon IsNot Nothing AndAlso Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(oldIcon.Handle)
         tGraphics.Dispose()
         tFont.Dispose()
         tBrush.Dispose()
         BackColorB.Dispose()
         tBitmap.Dispose()
-        myBitmap.Dispose()
     
     End Sub
 
